@@ -231,7 +231,7 @@ Partial Public Class frmMain
         Me.lblCost.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblCost.Location = New System.Drawing.Point(184, 248)
         Me.lblCost.Name = "lblCost"
-        Me.lblCost.Size = New System.Drawing.Size(192, 16)
+        Me.lblCost.Size = New System.Drawing.Size(192, 20)
         Me.lblCost.TabIndex = 16
         Me.lblCost.Text = "TOTAL COST    $00,000.00"
         Me.lblCost.TextAlign = System.Drawing.ContentAlignment.TopCenter
@@ -263,7 +263,7 @@ Partial Public Class frmMain
         Me.lblPerPerson.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblPerPerson.Location = New System.Drawing.Point(184, 272)
         Me.lblPerPerson.Name = "lblPerPerson"
-        Me.lblPerPerson.Size = New System.Drawing.Size(192, 16)
+        Me.lblPerPerson.Size = New System.Drawing.Size(192, 20)
         Me.lblPerPerson.TabIndex = 19
         Me.lblPerPerson.Text = "PER PERSON    $00,000.00"
         Me.lblPerPerson.TextAlign = System.Drawing.ContentAlignment.TopCenter
