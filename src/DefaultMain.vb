@@ -91,9 +91,12 @@ Module DefaultMain
 
 
     Sub BackupData()
-        ' On a first run there may be no route file yet, so the copy is skipped.
+        ' On a first run there may be no data file yet, so its copy is skipped.
         If CommonTasks.FileExists(Route.RTE_DIAG.File_01) = True Then
             CommonTasks.FileCopy(Route.RTE_DIAG.File_01, Route.RTE_DIAG.FileBackup)
+        End If
+        If CommonTasks.FileExists(MilesPerGallon.MPG_DIAG.File_01) = True Then
+            CommonTasks.FileCopy(MilesPerGallon.MPG_DIAG.File_01, MilesPerGallon.MPG_DIAG.FileBackup)
         End If
     End Sub
 

@@ -62,9 +62,9 @@ Partial Public Class frmMain
 
     Private Sub lblCalculate_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblCalculate.LinkClicked
         Dim intCount As Integer
-        Dim intMiles As Integer
+        Dim intMiles As Double
         Dim intTimes As Integer
-        Dim intMPG As Integer
+        Dim intMPG As Double
         Dim dblGasCost As Double
         Dim dblTripCost As Double
         Dim dblPerCost As Double
@@ -94,9 +94,9 @@ Partial Public Class frmMain
         End If
 
         ' Get values
-        intMiles = CInt(txtMiles.Text)
+        intMiles = CDbl(txtMiles.Text)
         intTimes = CInt(txtTimes.Text)
-        intMPG = CInt(txtMPG.Text)
+        intMPG = CDbl(txtMPG.Text)
         dblGasCost = CDbl(txtGasCost.Text)
         intCount = CInt(txtContribs.Text)
 
@@ -214,6 +214,7 @@ Partial Public Class frmMain
 
         ' Get vehicle
         If blnUpdate = False Then strVehicle = InputBox("Please enter vehicle name.", "Add Car")
+        If strVehicle = "" Then Exit Sub
 
         ' Get value
         If blnUpdate = True Then
@@ -312,6 +313,7 @@ Partial Public Class frmMain
 
         ' Get route name
         If blnUpdate = False Then strName = InputBox("Please enter route name.", "Add Route")
+        If strName = "" Then Exit Sub
 
         ' Get miles
         If blnUpdate = True Then

@@ -43,6 +43,10 @@ Public Class MainFormTests
             Click(form.lblCalculate)
             Assert.Equal("TOTAL COST    $17.43", form.lblCost.Text)
             Assert.Equal("PER PERSON    $8.72", form.lblPerPerson.Text)
+            form.txtMiles.Text = "120.5"
+            form.txtMPG.Text = "27.5"
+            Click(form.lblCalculate)
+            Assert.Equal("TOTAL COST    $19.10", form.lblCost.Text)
             Assert.Equal("2", Setting("txtTimes"))
             Assert.Equal("2", Setting("txtContribs"))
             Assert.Equal("Work", Setting("cboRoute"))
