@@ -62,13 +62,13 @@ Partial Public Class frmMain
 
     Private Sub lblCalculate_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblCalculate.LinkClicked
         Dim intCount As Integer
-        Dim intMiles As Double
+        Dim dblMiles As Double
         Dim intTimes As Integer
-        Dim intMPG As Double
+        Dim dblMPG As Double
         Dim dblGasCost As Double
         Dim dblTripCost As Double
         Dim dblPerCost As Double
-        Dim dblTripMPG As Double
+        Dim dblTripGallons As Double
 
         ' Check input
         If Not IsNumeric(txtMiles.Text) Then
@@ -94,18 +94,18 @@ Partial Public Class frmMain
         End If
 
         ' Get values
-        intMiles = CDbl(txtMiles.Text)
+        dblMiles = CDbl(txtMiles.Text)
         intTimes = CInt(txtTimes.Text)
-        intMPG = CDbl(txtMPG.Text)
+        dblMPG = CDbl(txtMPG.Text)
         dblGasCost = CDbl(txtGasCost.Text)
         intCount = CInt(txtContribs.Text)
 
         ' Calculate cost
-        intMiles = intMiles * intTimes
+        dblMiles = dblMiles * intTimes
         ' VB's "/" always yields a Double, so an mpg of 0 gives an infinite or NaN result rather
-        ' than an exception. The value is gallons used, e.g. 240 miles at 30 mpg is 8 gallons.
-        dblTripMPG = intMiles / intMPG
-        dblTripCost = dblTripMPG * dblGasCost
+        ' than an exception. For example, 240 miles at 30 mpg is 8 gallons.
+        dblTripGallons = dblMiles / dblMPG
+        dblTripCost = dblTripGallons * dblGasCost
         ' A contributor count of 0 gives an infinite share, not an exception. Worked example: 8
         ' gallons at 2.179 is 17.432 in total, and split 2 ways that is 8.716.
         dblPerCost = dblTripCost / intCount
