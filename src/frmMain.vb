@@ -12,7 +12,7 @@ Partial Public Class frmMain
 
 #Region " Load, Unload "
 
-    ' Variable decleration
+    ' Variable declaration
     Dim cboRoute_TextLock As Boolean = False
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -358,7 +358,7 @@ Partial Public Class frmMain
         ' entered.
         txtMiles.Text = strMiles
 
-        ' Save otes
+        ' Save routes
         Call Route.SaveData(False)
     End Sub
 
@@ -400,7 +400,7 @@ Partial Public Class frmMain
         cboRoute.Text = "<Select/Add Route>"
         txtMiles.Text = "0"
 
-        ' Save otes
+        ' Save routes
         Call Route.SaveData(False)
     End Sub
 
