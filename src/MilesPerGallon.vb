@@ -60,7 +60,7 @@ Module MilesPerGallon
         Dim C As Double
         Dim Bound As Double = Get_FieldCount(MPG_DIAG.Buffer)
         Dim FieldCount As Double
-        Dim DataArray(CInt(Bound)) As String
+        Dim DataArray(Bound) As String
         ' Leaves 9999 spare slots beyond the loaded count. For example, 10 fields give 2 records
         ' and 10001 slots.
         ReDim MPGD(CInt(Bound / MilesPerGallonDiagnostics.LastFillerField) + 9999)
@@ -68,14 +68,14 @@ Module MilesPerGallon
         MPG_DIAG.UBound = 0
         Sequential_Get_Field_String = MPG_DIAG.Buffer
         For C = 1 To Bound
-            DataArray(CInt(C)) = Sequential_Get_Field()
+            DataArray(C) = Sequential_Get_Field()
             FieldCount += 1
             ' A new record begins only when its first field is non-empty.
-            If FieldCount = 1 And DataArray(CInt(C)) <> String.Empty Then MPG_DIAG.UBound += 1
-            With MPGD(CInt(MPG_DIAG.UBound))
+            If FieldCount = 1 And DataArray(C) <> String.Empty Then MPG_DIAG.UBound += 1
+            With MPGD(MPG_DIAG.UBound)
                 Select Case FieldCount
-                    Case 1 : .Vehicle = DataArray(CInt(C))
-                    Case 2 : .Value = DataArray(CInt(C))
+                    Case 1 : .Vehicle = DataArray(C)
+                    Case 2 : .Value = DataArray(C)
                     ' The fifth field ends a record, so counting starts again at the next field.
                     Case MilesPerGallonDiagnostics.LastFillerField : FieldCount = 0
                 End Select
@@ -98,11 +98,10 @@ Module MilesPerGallon
             Exit Sub
         End If
         MPG_DIAG.Buffer = String.Empty
-        Dim A, B As Double, C As Integer
+        Dim A, B As Double
         For A = MPG_DIAG.LBound To MPG_DIAG.UBound
-            C = CInt(A)
-            MPG_DIAG.Buffer += MPGD(C).Vehicle & "|"
-            MPG_DIAG.Buffer += MPGD(C).Value
+            MPG_DIAG.Buffer += MPGD(A).Vehicle & "|"
+            MPG_DIAG.Buffer += MPGD(A).Value
             For B = 3 To MilesPerGallonDiagnostics.LastFillerField
                 MPG_DIAG.Buffer += "|"
             Next B
@@ -140,8 +139,8 @@ Module MilesPerGallon
         If Not RecordIndex = MPG_DIAG.UBound Then
             Dim A As Double
             For A = RecordIndex To MPG_DIAG.UBound - 1
-                MPGD(CInt(A)).Vehicle = MPGD(CInt(A + 1)).Vehicle
-                MPGD(CInt(A)).Value = MPGD(CInt(A + 1)).Value
+                MPGD(A).Vehicle = MPGD(A + 1).Vehicle
+                MPGD(A).Value = MPGD(A + 1).Value
             Next A
         End If
         MPG_DIAG.UBound -= 1

@@ -60,7 +60,7 @@ Module Route
         Dim C As Double
         Dim Bound As Double = Get_FieldCount(RTE_DIAG.Buffer)
         Dim FieldCount As Double
-        Dim DataArray(CInt(Bound)) As String
+        Dim DataArray(Bound) As String
         ' Leaves 9999 spare slots beyond the loaded count. For example, 15 fields give 3 records
         ' and 10002 slots.
         ReDim RTED(CInt(Bound / RouteDiagnostics.LastFillerField) + 9999)
@@ -68,14 +68,14 @@ Module Route
         RTE_DIAG.UBound = 0
         Sequential_Get_Field_String = RTE_DIAG.Buffer
         For C = 1 To Bound
-            DataArray(CInt(C)) = Sequential_Get_Field()
+            DataArray(C) = Sequential_Get_Field()
             FieldCount += 1
             ' A new record begins only when its first field is non-empty.
-            If FieldCount = 1 And DataArray(CInt(C)) <> String.Empty Then RTE_DIAG.UBound += 1
-            With RTED(CInt(RTE_DIAG.UBound))
+            If FieldCount = 1 And DataArray(C) <> String.Empty Then RTE_DIAG.UBound += 1
+            With RTED(RTE_DIAG.UBound)
                 Select Case FieldCount
-                    Case 1 : .Name = DataArray(CInt(C))
-                    Case 2 : .Miles = DataArray(CInt(C))
+                    Case 1 : .Name = DataArray(C)
+                    Case 2 : .Miles = DataArray(C)
                     ' The fifth field ends a record, so counting starts again at the next field.
                     Case RouteDiagnostics.LastFillerField : FieldCount = 0
                 End Select
@@ -98,11 +98,10 @@ Module Route
             Exit Sub
         End If
         RTE_DIAG.Buffer = String.Empty
-        Dim A, B As Double, C As Integer
+        Dim A, B As Double
         For A = RTE_DIAG.LBound To RTE_DIAG.UBound
-            C = CInt(A)
-            RTE_DIAG.Buffer += RTED(C).Name & "|"
-            RTE_DIAG.Buffer += RTED(C).Miles
+            RTE_DIAG.Buffer += RTED(A).Name & "|"
+            RTE_DIAG.Buffer += RTED(A).Miles
             For B = 3 To RouteDiagnostics.LastFillerField
                 RTE_DIAG.Buffer += "|"
             Next B
@@ -139,8 +138,8 @@ Module Route
         If Not RecordIndex = RTE_DIAG.UBound Then
             Dim A As Double
             For A = RecordIndex To RTE_DIAG.UBound - 1
-                RTED(CInt(A)).Name = RTED(CInt(A + 1)).Name
-                RTED(CInt(A)).Miles = RTED(CInt(A + 1)).Miles
+                RTED(A).Name = RTED(A + 1).Name
+                RTED(A).Miles = RTED(A + 1).Miles
             Next A
         End If
         RTE_DIAG.UBound -= 1
