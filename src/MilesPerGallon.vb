@@ -22,7 +22,7 @@ Module MilesPerGallon
         Dim Vehicle As String
         Dim Value As String
     End Structure
-    Public MPGD(99) As MilesPerGallonData
+    Public MPGD(MilesPerGallonDiagnostics.UBoundMax) As MilesPerGallonData
 
     Structure MilesPerGallonDiagnostics
         Dim File_01 As String

@@ -22,7 +22,7 @@ Module Route
         Dim Name As String
         Dim Miles As String
     End Structure
-    Public RTED(99) As RouteData
+    Public RTED(RouteDiagnostics.UBoundMax) As RouteData
 
     Structure RouteDiagnostics
         Dim File_01 As String
